@@ -42,10 +42,10 @@ Partial Public Class frmstart
     Dim BUT_A As Boolean
     Dim i As Integer
     Dim YD_DZ As Boolean
-    Dim lpBuffer As FixedLengthString
+    Dim lpBuffer As New FixedLengthString(10)
 #Region "窗体载入 "
 
-    Private Sub frmstart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmstart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim mustr As Integer = 8
         Dim yuc As Integer = 60
         Dim serial_key As Integer = 3000
@@ -348,7 +348,7 @@ Partial Public Class frmstart
                 .Add("200L180R20")
                 .Add("200L190R10")
             End With
-            COB_FWG.Text = sGetINI(sinifile, "预定网格", "TXTFWGLX500", "0")
+            COB_FWG.Text = sGetINI(sinifile, "预定网格", "TXTFWGLX", "0")
         ElseIf sGetINI(sinifile, "预定网格", "HXBL", "0") = 1 Then
             ' At 1:500 the same pattern uses steps of 20. For example "100L40R60" gives 40 + 60 =
             ' 100.
@@ -509,27 +509,27 @@ Partial Public Class frmstart
     ''' Hover colouring: blue while the pointer is over the button, black again when it leaves. The
     ''' other two buttons follow the same pattern.
     ''' </summary>
-    Private Sub cmdbp_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdbp_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbp.MouseEnter
         cmdbp.ForeColor = Color.Blue
     End Sub
 
-    Private Sub cmdbp_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdbp_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbp.MouseLeave
         cmdbp.ForeColor = Color.Black
     End Sub
 
-    Private Sub CMD_WGOK1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CMD_WGOK1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_WGOK1.MouseEnter
         CMD_WGOK1.ForeColor = Color.Blue
     End Sub
 
-    Private Sub CMD_WGOK1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CMD_WGOK1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_WGOK1.MouseLeave
         CMD_WGOK1.ForeColor = Color.Black
     End Sub
 
-    Private Sub cmd_WGOK_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_WGOK_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_WGOK.MouseEnter
         cmd_WGOK.ForeColor = Color.Blue
     End Sub
 
-    Private Sub cmd_WGOK_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_WGOK_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_WGOK.MouseLeave
         cmd_WGOK.ForeColor = Color.Black
     End Sub
 
@@ -537,7 +537,7 @@ Partial Public Class frmstart
     ''' The first click only reveals the custom grid panel and sets BUT_A. Every later click applies
     ''' the settings through WGSZ.
     ''' </summary>
-    Private Sub cmdbp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdbp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbp.Click
         GPB_WRITE.Visible = False
         GPB_js.Visible = False
         CMD_WGOK1.Text = "设置"
@@ -557,7 +557,7 @@ Partial Public Class frmstart
         End If
     End Sub
 
-    Private Sub cmd_WGOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_WGOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_WGOK.Click
         ' Both ranges must be strictly increasing. An equal maximum and minimum is rejected as
         ' well, and WGSZ is not reached from this button until both checks pass.
         If Me.NU_DH_MAX.Value <= Me.NU_DH_MIN.Value Then
@@ -576,9 +576,53 @@ Partial Public Class frmstart
     ''' Any resize snaps back to the same 576 by 536 size set during load, so the form keeps a fixed
     ''' size.
     ''' </summary>
-    Private Sub frmstart_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmstart_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Me.Height = 536
         Me.Width = 576
+    End Sub
+
+    Private Sub CMD_WGOK1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_WGOK1.Click
+        YD_DZ = True
+        WGSZ()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the shown grid settings to sinifile: the preset tab when YD_DZ is True, otherwise
+    ''' the custom style named by COB_DS.
+    ''' </summary>
+    Private Sub WGSZ()
+        If YD_DZ Then
+            writeINI(sinifile, "预定网格", "WGLX", COB_WGLX.SelectedIndex)
+            writeINI(sinifile, "预定网格", "HXBL", COB_HBL.SelectedIndex)
+            If COB_HBL.SelectedIndex = 0 Then
+                writeINI(sinifile, "预定网格", "TXTZWGLX", COB_ZWG.Text)
+                writeINI(sinifile, "预定网格", "TXTFWGLX", COB_FWG.Text)
+            Else
+                writeINI(sinifile, "预定网格", "TXTZWGLX500", COB_ZWG.Text)
+                writeINI(sinifile, "预定网格", "TXTFWGLX500", COB_FWG.Text)
+            End If
+            writeINI(sinifile, "预定网格", "ZXMIN", NU_ZMIN.Value)
+            writeINI(sinifile, "预定网格", "GCJZ", COB_GC.SelectedIndex)
+        Else
+            writeINI(sinifile, "定制网格", "YS", COB_DS.Text)
+            writeINI(sinifile, COB_DS.Text, "HXBL", COB_DHXBL.SelectedIndex)
+            writeINI(sinifile, COB_DS.Text, "ZXBL", COB_ZXBL.SelectedIndex)
+            writeINI(sinifile, COB_DS.Text, "HX_MAX", NU_DH_MAX.Value)
+            writeINI(sinifile, COB_DS.Text, "HX_MIN", NU_DH_MIN.Value)
+            writeINI(sinifile, COB_DS.Text, "ZX_MAX", NU_DZ_MAX.Value)
+            writeINI(sinifile, COB_DS.Text, "ZX_MIN", NU_DZ_MIN.Value)
+            writeINI(sinifile, COB_DS.Text, "GCJZ", COB_D_GCZZ.SelectedIndex)
+            writeINI(sinifile, COB_DS.Text, "CW_COLOR", Lbl_C_Color.BackColor.ToArgb)
+            writeINI(sinifile, COB_DS.Text, "XW_COLOR", Lbl_X_color.BackColor.ToArgb)
+            writeINI(sinifile, COB_DS.Text, "BZ_COLOR", Lbl_B_color.BackColor.ToArgb)
+        End If
+    End Sub
+
+    '粗网格、细网格、标注颜色的选择
+    Private Sub Lbl_color_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lbl_C_Color.Click, Lbl_X_color.Click, Lbl_B_color.Click
+        If myform3.ShowDialog() = DialogResult.OK Then
+            CType(sender, Label).BackColor = Color.FromArgb(COLOR_ID)
+        End If
     End Sub
 
 #End Region

@@ -50,7 +50,7 @@ Partial Public Class frmstart
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         FSO = New System.IO.FileInfo(WGWJJ)
         DirName = FSO.DirectoryName
-        VarDimNamesX = System.IO.Directory.GetFiles(DirName, "*.txt")
+        VarDimNamesX = System.IO.Directory.GetFiles(DirName, "*.TXT")
         J = VarDimNamesX.Length
         PRB_DMJD.Minimum = 1
         PRB_DMJD.Maximum = J
@@ -229,7 +229,7 @@ Partial Public Class frmstart
                     txtPT(1) = INSERTPYY(1)
                     txtPT(2) = 0.0
                 ElseIf CDbl(sGetINI(sinifile, "预定网格", "HXBL", "0")) = 1 Then
-                    txtPT(0) = INSERTPYY(0) - Val(Mid(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX500", "0"), 1), 2, Len(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX", "0"), 1)))) / 2.5 - 0.7
+                    txtPT(0) = INSERTPYY(0) - Val(Mid(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX500", "0"), 1), 2, Len(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX500", "0"), 1)))) / 2.5 - 0.7
                     txtPT(1) = INSERTPYY(1)
                     txtPT(2) = 0.0
                 End If
@@ -240,7 +240,7 @@ Partial Public Class frmstart
                     txtPT(1) = INSERTPYY(1)
                     txtPT(2) = 0.0
                 ElseIf CDbl(sGetINI(sinifile, "预定网格", "HXBL", "0")) = 1 Then
-                    txtPT(0) = INSERTPYY(0) - Val(Mid(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX500", "0"), 1), 2, Len(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX", "0"), 1)))) / 2.5 - 0.7
+                    txtPT(0) = INSERTPYY(0) - Val(Mid(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX500", "0"), 1), 2, Len(fjxyLR(sGetINI(sinifile, "预定网格", "TXTFWGLX500", "0"), 1)))) / 2.5 - 0.7
                     txtPT(1) = INSERTPYY(1)
                     txtPT(2) = 0.0
                 End If

@@ -47,7 +47,7 @@ Partial Public Class frmstart
         Dim file1 As New System.IO.FileInfo(FILE_DM)
         Dim fpath As String = file1.DirectoryName
         Dim files As String()
-        files = Directory.GetFiles(fpath, "*.txt")
+        files = Directory.GetFiles(fpath, "*.TXT")
         Dim FILECOUNT As Integer
         Dim i As Integer
         Dim l As Integer
@@ -58,7 +58,7 @@ Partial Public Class frmstart
         LBL_ts.Text = "正在后台运行CAD2004..."
         LBL_ts.Visible = True
         Application.DoEvents()
-        Dim line As String
+        Dim line As String = fpath & "\"
         Try
             Cursor.Current = Cursors.WaitCursor
             ' Attaches to a running AutoCAD with this ProgID, otherwise starts a new instance.
@@ -225,7 +225,7 @@ Partial Public Class frmstart
         acadApp.ZoomAll()
         StatusBar_SX.Text = " 【宇飞断面之星V3.0】-常州宇飞科技电脑工作室"
     End Sub
-    Private Sub cmd_next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_next.Click
         If txtall.Text = "" Then
             Exit Sub
         End If
@@ -255,7 +255,7 @@ Partial Public Class frmstart
             TXTDMH.Focus()
         End If
     End Sub
-    Private Sub cmd_write_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_write_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_write.Click
         TXTDMH.Clear()
         TXThs_gc.Clear()
         TXThs_ds.Clear()
@@ -265,7 +265,7 @@ Partial Public Class frmstart
         txtall.Text = ""
         TXTDMH.Focus()
     End Sub
-    Private Sub TXTDMH_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TXTDMH_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXTDMH.KeyPress
         If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) _
         Or e.KeyChar = Char.Parse("+") Or e.KeyChar = Char.Parse("-") Or e.KeyChar = Char.Parse(".") Then
             ' Enter passes the control-character test above. It is swallowed here and moves focus
@@ -280,7 +280,7 @@ Partial Public Class frmstart
         End If
     End Sub
 
-    Private Sub TXThs_GC_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TXThs_GC_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXThs_gc.KeyPress
         If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) _
         Or e.KeyChar = Char.Parse("-") Or e.KeyChar = Char.Parse(".") Then
             If e.KeyChar = ChrW(13) Then
@@ -297,7 +297,7 @@ Partial Public Class frmstart
         End If
     End Sub
 
-    Private Sub TXThs_ds_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TXThs_ds_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXThs_ds.KeyPress
         If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) _
         Or e.KeyChar = Char.Parse("-") Or e.KeyChar = Char.Parse(".") Then
             If e.KeyChar = ChrW(13) Then
@@ -313,7 +313,7 @@ Partial Public Class frmstart
 
     End Sub
 
-    Private Sub TXTsm_ds_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TXTsm_ds_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXTsm_ds.KeyPress
         If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) _
         Or e.KeyChar = Char.Parse("-") Or e.KeyChar = Char.Parse(".") Then
             If e.KeyChar = ChrW(13) Then
@@ -329,7 +329,7 @@ Partial Public Class frmstart
 
     End Sub
 
-    Private Sub TXT_qdj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TXT_qdj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_qdj.KeyPress
         If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) _
         Or e.KeyChar = Char.Parse("-") Or e.KeyChar = Char.Parse(".") Then
             If e.KeyChar = ChrW(13) Then
@@ -351,7 +351,7 @@ Partial Public Class frmstart
         End If
 
     End Sub
-    Private Sub TXT_ds_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TXT_ds_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_ds.KeyPress
         If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) _
         Or e.KeyChar = Char.Parse("-") Or e.KeyChar = Char.Parse(".") Then
             If e.KeyChar = ChrW(13) Then
@@ -368,12 +368,12 @@ Partial Public Class frmstart
         End If
 
     End Sub
-    Private Sub RDB_gc_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDB_gc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RDB_gc.Click
         zf_bz = -1
         LBL_DS.Text = "高    程"
         TXT_qdj.Focus()
     End Sub
-    Private Sub RDB_ds_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDB_ds_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RDB_ds.Click
         zf_bz = 1
         If RDB_sx.Checked = True Then
             LBL_DS.Text = "水    深"
@@ -383,7 +383,7 @@ Partial Public Class frmstart
 
         TXT_qdj.Focus()
     End Sub
-    Private Sub RDB_ld_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDB_ld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RDB_ld.Click
         If RDB_gc.Checked = True Then
             LBL_DS.Text = "高    程"
         Else
@@ -391,7 +391,7 @@ Partial Public Class frmstart
         End If
         TXT_qdj.Focus()
     End Sub
-    Private Sub RDB_SX_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDB_SX_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RDB_sx.Click
         If RDB_gc.Checked = True Then
             LBL_DS.Text = "高    程"
         Else
@@ -400,7 +400,7 @@ Partial Public Class frmstart
         TXT_qdj.Focus()
 
     End Sub
-    Private Sub txtall_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtall_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtall.TextChanged
         ' Keeps all_sj in step with edits typed straight into txtall.
         all_sj = txtall.Text
     End Sub
@@ -421,12 +421,12 @@ Partial Public Class frmstart
                 StatusBar_SX.Text = " 【宇飞断面之星V3.0】-常州宇飞科技电脑工作室"
                 Exit Sub
             End If
-            ' Keeps everything up to and including the last backslash, so D:\a\b.dm gives D:\a\.
+            ' Keeps everything up to and including the last path separator, so D:\a\b.dm gives D:\a\.
             Dim a As String = ""
             Do
                 Dim c As Integer
                 Dim bufstr As String
-                c = InStr(1, FILE_DM, "\")
+                c = InStr(1, FILE_DM, Path.DirectorySeparatorChar)
                 If c = 0 Then Exit Do
                 bufstr = Mid(FILE_DM, 1, c)
                 FILE_DM = Mid(FILE_DM, c + 1)
@@ -498,19 +498,19 @@ Partial Public Class frmstart
 
     End Sub
 
-    Private Sub cmd_find_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_find_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_find.MouseEnter
         cmd_find.ForeColor = Color.Blue
     End Sub
-    Private Sub cmd_find_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_find_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_find.MouseLeave
         cmd_find.ForeColor = Color.Black
     End Sub
-    Private Sub cmd_dmjs_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_dmjs_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_dmjs.MouseEnter
         cmd_dmjs.ForeColor = Color.Blue
     End Sub
-    Private Sub cmd_dmjs_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_dmjs_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_dmjs.MouseLeave
         cmd_dmjs.ForeColor = Color.Black
     End Sub
-    Private Sub cmd_find_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_find_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_find.Click
         lstfile.Items.Clear()
         OpenFileDialog_px.FileName = ""
         With OpenFileDialog_px
@@ -546,4 +546,9 @@ Partial Public Class frmstart
     End Sub
 
 
+
+    '将录入的数据保存为断面原始数据文件
+    Private Sub SaveFileAs(ByVal filename As String)
+        File.WriteAllText(filename, txtall.Text, System.Text.Encoding.Default)
+    End Sub
 End Class

@@ -13,7 +13,7 @@ Partial Public Class frmstart
     ''' end with a path separator. Success and failure both clear the list, disable this button and
     ''' reset the path, so a folder has to be chosen again before another run.
     ''' </summary>
-    Private Sub cmd_dmjs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_dmjs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_dmjs.Click
         Dim I As Integer
         Dim fil As DirectoryInfo
         Dim sr1 As StreamReader
@@ -108,7 +108,7 @@ Partial Public Class frmstart
         End Try
     End Sub
 
-    Private Sub COB_ZXBL_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub COB_ZXBL_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COB_ZXBL.SelectedIndexChanged
         ' The text must match exactly, including the full-width colon. Any other text leaves the
         ' steps unchanged. Resetting to 0 keeps the value a multiple of the new step.
         If COB_ZXBL.Text = "1：100" Then
@@ -129,7 +129,7 @@ Partial Public Class frmstart
         End If
     End Sub
 
-    Private Sub COB_DHXBL_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub COB_DHXBL_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COB_DHXBL.SelectedIndexChanged
         If COB_DHXBL.Text = "1：100" Then
             NU_DH_MAX.Increment = 5
             NU_DH_MAX.Value = 0
@@ -148,56 +148,111 @@ Partial Public Class frmstart
         End If
     End Sub
 
-    Private Sub Men_HELP_about_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Men_HELP_about_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Men_HELP_about.Click
         myform4.ShowDialog()
 
     End Sub
 
-    Private Sub Menu_YDWG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Menu_YDWG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Menu_YDWG.Click
         subTOOL("预定网格绘断面")
 
     End Sub
 
-    Private Sub MUN_TXT_WRITE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MUN_TXT_WRITE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MUN_TXT_WRITE.Click
         subTOOL("断面原始数据录入")
     End Sub
 
-    Private Sub MUN_SJ_PX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MUN_SJ_PX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MUN_SJ_PX.Click
         subTOOL("断面数据排序")
     End Sub
 
-    Private Sub MUN_SJ_JS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MUN_SJ_JS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MUN_SJ_JS.Click
         subTOOL("断面数据计算")
     End Sub
 
-    Private Sub Menu_DZWG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Menu_DZWG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Menu_DZWG.Click
         subTOOL("定制网格绘断面")
     End Sub
 
-    Private Sub Menu_CAD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Menu_CAD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Menu_CAD.Click
         subTOOL("加载并运行CAD2004")
     End Sub
 
-    Private Sub Menu_EXIT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Menu_EXIT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Menu_EXIT.Click
         subTOOL("退出断面之星")
     End Sub
 
-    Private Sub MUN_CAD_WRITE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MUN_CAD_WRITE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MUN_CAD_WRITE.Click
         subTOOL("断面原始数据CAD录入")
 
     End Sub
 
-    Private Sub MUN_SJ_EXCEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MUN_SJ_EXCEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MUN_SJ_EXCEL.Click
         subTOOL("断面数据导入EXCEL")
     End Sub
 
-    Private Sub Menu_HELP_ZC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Menu_HELP_ZC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Menu_HELP_ZC.Click
         subTOOL("注册")
 
     End Sub
 
-    Private Sub MenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem20.Click
         subTOOL("帮助")
     End Sub
 
+
+    Private Sub TOOL_GJ_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles TOOL_GJ.ButtonClick
+        subTOOL(e.Button.ToolTipText)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the command of a menu item or toolbar button; name is the button's tooltip.
+    ''' </summary>
+    Public Sub subTOOL(ByVal name As String)
+        Select Case name
+            Case "断面原始数据录入"
+                GPB_js.Visible = False
+                GPB_WRITE.Visible = True
+                StatusBar_SX.Text = " 断面原始数据录入..."
+                TXTDMH.Focus()
+            Case "断面数据排序"
+                SJ_PX()
+            Case "断面数据计算"
+                GPB_WRITE.Visible = False
+                GPB_js.Visible = True
+                StatusBar_SX.Text = " 断面数据计算..."
+            Case "预定网格绘断面"
+                CAD_YDWG()
+            Case "定制网格绘断面"
+                CAD_DZWG()
+            Case "加载并运行CAD2004", "断面原始数据CAD录入"
+                CAD_RUN()
+            Case "断面数据导入EXCEL"
+                myform5.ShowDialog()
+            Case "帮助"
+                MsgBox(File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory & "help.txt", System.Text.Encoding.UTF8), MsgBoxStyle.Information, "帮助")
+            Case "注册"
+                If Zhuce = -8 Then
+                    MsgBox("软件已经注册!", vbInformation, "注册")
+                Else
+                    MsgBox("软件没有注册!", vbInformation, "注册")
+                End If
+            Case "退出断面之星"
+                Me.Close()
+        End Select
+    End Sub
+
+    '启动CAD，加载并运行断面菜单宏
+    Private Sub CAD_RUN()
+        Try
+            acadApp = GetObject(, "AutoCAD.Application.16")
+        Catch ex As Exception
+            acadApp = CreateObject("AutoCAD.Application.16")
+        End Try
+        acadApp.Visible = True
+        acadDoc = acadApp.ActiveDocument
+        acadDoc.Application.LoadDVB(acadDoc.Application.Path & "\VBA\VBA_DMST.dvb")
+        acadDoc.SendCommand(Chr(27) & Chr(27))
+        acadDoc.Application.RunMacro("DM_CD.add_Menu")
+    End Sub
 End Class

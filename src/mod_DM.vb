@@ -596,4 +596,21 @@ Partial Module MOD_DM
     End Function
 
 
+
+    '返回指定名称的图层，不存在时新建，并设定颜色
+    Public Function CreateLayer(ByVal name As String, ByVal color As Integer) As AutoCAD.AcadLayer
+        Dim oLayer As AutoCAD.AcadLayer = Nothing
+        For Each layer As AutoCAD.AcadLayer In acadDoc.Layers
+            If StrComp(layer.Name, name) = 0 Then oLayer = layer
+        Next
+        If oLayer Is Nothing Then oLayer = acadDoc.Layers.Add(name)
+        oLayer.color = color
+        CreateLayer = oLayer
+    End Function
+
+    '以两个对角点绘制封闭的矩形多段线
+    Public Function AddRectangle(ByVal corner1() As Double, ByVal corner2() As Double) As AutoCAD.AcadLWPolyline
+        Dim pts() As Double = {corner1(0), corner1(1), corner2(0), corner1(1), corner2(0), corner2(1), corner1(0), corner2(1), corner1(0), corner1(1)}
+        AddRectangle = acadDoc.ModelSpace.AddLightWeightPolyline(pts)
+    End Function
 End Module
