@@ -1,0 +1,106 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Runs each test on one window thread and answers the modal windows a job opens, in order.
+Public Module Gui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private ReadOnly uiThread As Thread = StartThread()
+    Private answers As Queue(Of Action(Of Form))
+    Private lastAnswered As Form
+    ' The text of every message box closed during the last Run.
+    Public Messages As New List(Of String)
+
+    Private Function StartThread() As Thread
+        Dim t As New Thread(Sub()
+                                For Each item In work.GetConsumingEnumerable()
+                                    item()
+                                Next
+                            End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        Return t
+    End Function
+
+    ' Runs body on the window thread; each modal window it opens gets the next answer, or is closed.
+    Public Sub Run(body As Action, ParamArray answerList() As Action(Of Form))
+        Dim failure As Exception = Nothing
+        Dim done As New ManualResetEventSlim
+        work.Add(Sub()
+                     answers = New Queue(Of Action(Of Form))(answerList)
+                     Messages = New List(Of String)
+                     lastAnswered = Nothing
+                     Dim timer As New System.Windows.Forms.Timer With {.Interval = 40}
+                     AddHandler timer.Tick, AddressOf AnswerTopDialog
+                     timer.Start()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     timer.Dispose()
+                     done.Set()
+                 End Sub)
+        done.Wait()
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+        Assert.Empty(answers)
+    End Sub
+
+    Private Sub AnswerTopDialog(sender As Object, e As EventArgs)
+        If lastAnswered IsNot Nothing AndAlso lastAnswered.Visible Then Return
+        Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        If top Is Nothing Then Return
+        lastAnswered = top
+        Dim text = top.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        If text IsNot Nothing Then
+            Messages.Add(CStr(text.GetValue(top)))
+            top.Close()
+        ElseIf answers.Count > 0 Then
+            answers.Dequeue()(top)
+        Else
+            Messages.Add("unexpected window " & top.Text)
+            top.Close()
+        End If
+    End Sub
+
+    ' Answers a file dialog by typing the path into its name box and pressing its open button.
+    Public Function PickFile(dialog As FileDialog, path As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                   CType(field("fileNameComboBox"), ComboBox).Text = path
+                   CType(field("openSaveButton"), Button).PerformClick()
+               End Sub
+    End Function
+
+    ' Answers a file dialog with its cancel button.
+    Public Function CancelFile(dialog As FileDialog) As Action(Of Form)
+        Return Sub(f) CType(GetType(FileDialog).GetField("cancelButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Button).PerformClick()
+    End Function
+
+    ' The main window as a user sees it after the start: shown, with the key's refusal answered.
+    Public Function ShowMain() As frmstart
+        Dim main As New frmstart
+        main.Show()
+        Return main
+    End Function
+
+    ' Types text into a box and presses Enter, as a user would.
+    Public Sub TypeLine(box As TextBox, text As String)
+        box.Text = text
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    Public Sub ClickToolButton(main As frmstart, button As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.TOOL_GJ, {New ToolBarButtonClickEventArgs(button)})
+    End Sub
+
+    Public Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "dmtest" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+End Module
