@@ -1,6 +1,10 @@
 /* Stand-in for the two INI calls of Windows' kernel32 that mod_start declares, which this
    machine has not. The file holds "[section]" lines and "key=value" lines under them; names
-   compare without regard to ASCII case, and '\' in a path is taken as a separator. */
+   compare without regard to ASCII case, and '\' in a path is taken as a separator.
+   Mono hands each ByVal String of a VB Declare over as a UTF-8 copy and, on return, reads back
+   as many bytes as the string has characters, so a Chinese name would be cut inside a character:
+   the inputs, only the caller's own copies, are overwritten with one-byte characters after use,
+   and the count returned is in characters. */
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -12,6 +16,19 @@ static char *unix_path(const char *path)
     for (c = copy; *c; c++)
         if (*c == '\\') *c = '/';
     return copy;
+}
+
+static void release(const char *s)
+{
+    if (s) memset((char *)s, '?', strlen(s));
+}
+
+static int characters(const char *s, int bytes)
+{
+    int n = 0, i;
+    for (i = 0; i < bytes; i++)
+        if ((s[i] & 0xC0) != 0x80) n++;
+    return n;
 }
 
 static char *trim(char *s)
@@ -63,11 +80,18 @@ int GetPrivateProfileStringA(const char *section, const char *key, const char *d
         fclose(f);
     }
     if (!found) found = def ? def : "";
-    if (size <= 0) return 0;
     n = (int)strlen(found);
-    if (n > size - 1) n = size - 1;
-    memcpy(buffer, found, n);
-    buffer[n] = 0;
+    if (n > size - 1) n = size > 0 ? size - 1 : 0;
+    while (n > 0 && (found[n] & 0xC0) == 0x80) n--;
+    if (size > 0) {
+        memcpy(buffer, found, n);
+        buffer[n] = 0;
+    }
+    n = characters(buffer, n);
+    release(section);
+    release(key);
+    release(def);
+    release(file);
     return n;
 }
 
@@ -109,5 +133,9 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
         fclose(f);
     }
     free(out);
+    release(section);
+    release(key);
+    release(value);
+    release(file);
     return f != NULL;
 }
