@@ -91,11 +91,16 @@ Public Module Gui
     ' Types text into a box and presses Enter, as a user would.
     Public Sub TypeLine(box As TextBox, text As String)
         box.Text = text
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
+        Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
+    ' Raises a control's event through its On... method, as the window would on a user's action.
+    Public Sub Raise(target As Control, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
     End Sub
 
     Public Sub ClickToolButton(main As frmstart, button As ToolBarButton)
-        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.TOOL_GJ, {New ToolBarButtonClickEventArgs(button)})
+        Raise(main.TOOL_GJ, "OnButtonClick", New ToolBarButtonClickEventArgs(button))
     End Sub
 
     Public Function NewFolder() As String
