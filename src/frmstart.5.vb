@@ -230,7 +230,7 @@ Partial Public Class frmstart
             Case "断面数据导入EXCEL"
                 myform5.ShowDialog()
             Case "帮助"
-                MsgBox(File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory & "help.txt", System.Text.Encoding.UTF8), MsgBoxStyle.Information, "帮助")
+                MsgBox(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "help.txt"), System.Text.Encoding.UTF8), MsgBoxStyle.Information, "帮助")
             Case "注册"
                 If Zhuce = -8 Then
                     MsgBox("软件已经注册!", vbInformation, "注册")

@@ -51,9 +51,8 @@ Public Module Gui
     End Sub
 
     Private Sub AnswerTopDialog(sender As Object, e As EventArgs)
-        If lastAnswered IsNot Nothing AndAlso lastAnswered.Visible Then Return
         Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-        If top Is Nothing Then Return
+        If top Is Nothing OrElse top Is lastAnswered Then Return
         lastAnswered = top
         Dim text = top.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         If text IsNot Nothing Then
