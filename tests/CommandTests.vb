@@ -1,4 +1,6 @@
 Public Class CommandTests
+    Inherits GuiTest
+
     ' Runs body on a shown main window, with the given answers, and returns what the stand-ins printed.
     Private Shared Function Printed(body As Action(Of frmstart), ParamArray answers() As Action(Of Form)) As String
         Dim main As frmstart = Nothing

@@ -1,6 +1,8 @@
 Imports AutoCAD
 
 Public Class DrawingTests
+    Inherits GuiTest
+
     ' Writes K1..Kn.TXT as 断面数据计算 does, chained K1 > K2 > ... > END; section k starts at elevation k + 1.
     Private Shared Function SectionFolder(count As Integer) As String
         Dim folder = Path.Combine(NewFolder(), "SJCG")

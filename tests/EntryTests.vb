@@ -1,4 +1,6 @@
 Public Class EntryTests
+    Inherits GuiTest
+
     Private Shared Sub TypeStation(main As frmstart, section As String)
         TypeLine(main.TXTDMH, section)
         TypeLine(main.TXThs_gc, "100")

@@ -5,6 +5,12 @@ Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+Public MustInherit Class GuiTest
+    Protected Sub New()
+        Gui.Ready()
+    End Sub
+End Class
+
 ' Runs each test on one window thread and answers the modal windows a job opens, in order.
 Public Module Gui
     Private ReadOnly work As New BlockingCollection(Of Action)
@@ -15,16 +21,28 @@ Public Module Gui
     Public Messages As New List(Of String)
 
     Private Function StartThread() As Thread
+        Dim queue = work
         Dim t As New Thread(Sub()
-                                For Each item In work.GetConsumingEnumerable()
+                                For Each item In queue.GetConsumingEnumerable()
                                     item()
                                 Next
                             End Sub)
         t.IsBackground = True
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
+        ' mod_start makes its forms when first touched, which must be on this thread.
+        Dim started As New ManualResetEventSlim
+        queue.Add(Sub()
+                      COLOR_ID = COLOR_ID
+                      started.Set()
+                  End Sub)
+        started.Wait()
         Return t
     End Function
+
+    ' Called by every test class before its test, so the window thread is ready first.
+    Public Sub Ready()
+    End Sub
 
     ' Runs body on the window thread; each modal window it opens gets the next answer, or is closed.
     Public Sub Run(body As Action, ParamArray answerList() As Action(Of Form))

@@ -1,4 +1,6 @@
 Public Class SettingsTests
+    Inherits GuiTest
+
     Private Shared Function Ini(section As String, key As String) As String
         Return sGetINI(sinifile, section, key, "missing")
     End Function

@@ -1,4 +1,6 @@
 Public Class SortAndComputeTests
+    Inherits GuiTest
+
     Private Shared Function Lines(ParamArray text() As String) As String
         Return String.Join(vbCrLf, text) & vbCrLf
     End Function

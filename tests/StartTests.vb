@@ -1,4 +1,6 @@
 Public Class StartTests
+    Inherits GuiTest
+
     <Fact>
     Public Sub Start_behind_refused_key_shows_refusal_and_leaves_grid_lists_empty()
         Dim main As frmstart = Nothing
