@@ -9,18 +9,11 @@ Imports System.Runtime.InteropServices
 Namespace AutoCAD
 
     Public Enum AcColor
-        acByBlock = 0
-        acRed = 1
-        acYellow = 2
-        acGreen = 3
         acCyan = 4
-        acBlue = 5
-        acMagenta = 6
         acWhite = 7
     End Enum
 
     Public Enum AcAlignment
-        acAlignmentLeft = 0
         acAlignmentRight = 2
         acAlignmentMiddle = 4
         acAlignmentMiddleRight = 11

@@ -6,7 +6,7 @@ Public Class SettingsTests
     End Function
 
     ' The main window behind the refused key, with the grid lists filled as Load fills them.
-    Private Shared Function ShowSettings() As frmstart
+    Private Shared Function ShowSettings(Optional customTab As Boolean = False) As frmstart
         Dim main = ShowMain()
         sinifile = NewFolder() & "\dmini.ini"
         main.COB_WGLX.Items.AddRange({"正网格", "负网格"})
@@ -17,6 +17,7 @@ Public Class SettingsTests
         main.COB_ZXBL.Items.AddRange({"1：100", "1：200", "1：500"})
         main.COB_D_GCZZ.Items.AddRange({"黄海基面", "吴淞基面"})
         main.cmdbp.PerformClick()
+        If customTab Then CType(main.Tab_DWG.Parent, TabControl).SelectedTab = main.Tab_DWG
         Return main
     End Function
 
@@ -47,8 +48,7 @@ Public Class SettingsTests
     Public Sub Custom_settings_are_saved_under_the_style_name()
         Dim main As frmstart = Nothing
         Gui.Run(Sub()
-                    main = ShowSettings()
-                    CType(main.Tab_DWG.Parent, TabControl).SelectedTab = main.Tab_DWG
+                    main = ShowSettings(True)
                     main.COB_DS.Text = "定制样式2"
                     main.COB_DHXBL.SelectedIndex = 1
                     main.COB_ZXBL.SelectedIndex = 0
@@ -70,8 +70,7 @@ Public Class SettingsTests
     Public Sub Custom_range_without_a_larger_maximum_is_refused()
         Dim main As frmstart = Nothing
         Gui.Run(Sub()
-                    main = ShowSettings()
-                    CType(main.Tab_DWG.Parent, TabControl).SelectedTab = main.Tab_DWG
+                    main = ShowSettings(True)
                     main.COB_DS.Text = "定制样式1"
                     main.cmd_WGOK.PerformClick()
                 End Sub)
@@ -84,8 +83,7 @@ Public Class SettingsTests
     Public Sub Colour_chooser_sets_the_clicked_label()
         Dim main As frmstart = Nothing
         Gui.Run(Sub()
-                    main = ShowSettings()
-                    CType(main.Tab_DWG.Parent, TabControl).SelectedTab = main.Tab_DWG
+                    main = ShowSettings(True)
                     Raise(main.Lbl_X_color, "OnClick", EventArgs.Empty)
                 End Sub, Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text = "绿").PerformClick())
         Assert.Equal(-16744448, main.Lbl_X_color.BackColor.ToArgb())
