@@ -10,9 +10,10 @@
 #include <string.h>
 #include <strings.h>
 
+/* A missing file name means win.ini in the current folder, as on Windows. */
 static char *unix_path(const char *path)
 {
-    char *copy = strdup(path), *c;
+    char *copy = strdup(path ? path : "win.ini"), *c;
     for (c = copy; *c; c++)
         if (*c == '\\') *c = '/';
     return copy;
