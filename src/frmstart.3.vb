@@ -430,7 +430,7 @@ Partial Public Class frmstart
             acadDoc.SendCommand(CMD)
             acadDoc.Application.RunMacro("DM_CD.add_Menu")
         Catch errs
-            Exit Sub
+            MsgBox("断面菜单加载失败：" & errs.Message, MsgBoxStyle.Critical, "错误")
         End Try
         PRB_DMJD.Visible = False
         LBL_ts.Visible = False

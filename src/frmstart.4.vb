@@ -166,7 +166,7 @@ Partial Public Class frmstart
                 ElseIf CDbl(sGetINI(sinifile, sGetINI(sinifile, "定制网格", "YS", "0"), "ZXBL", "0")) = 1 Then
                     NDSJ(j1) = -7 * (i - 1) - (i - 1) * (YBZXZ - YBZDZ) + xsj
                 Else
-                    NDSJ(j1) = -7 * (i - 1) - (i - 1) * (YBZXZ - YBZDZ) / 2.5 + xsj
+                    NDSJ(j1) = -7 * (i - 1) - (i - 1) * (YBZXZ - YBZDZ) / 2.5 + xsj / 2.5
                 End If
                 j1 = j1 + 1
             Loop
@@ -217,9 +217,8 @@ Partial Public Class frmstart
             acadDoc.Application.RunMacro("DM_CD.add_Menu")
         Catch ex As Exception
 
-            ' Any failure here returns before AutoCAD is made visible and before the status bar is
-            ' reset.
-            Return '如果出错，则返回，不特别处理错误
+            ' A failure here is reported; AutoCAD is still made visible and the status bar reset.
+            MsgBox("断面菜单加载失败：" & ex.Message, MsgBoxStyle.Critical, "错误")
         End Try
         acadApp.Visible = True
         acadApp.ZoomAll()

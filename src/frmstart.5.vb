@@ -98,8 +98,8 @@ Partial Public Class frmstart
         Catch ex As Exception
             msg = "程序出现的错误(大约在" & lstfile.Items(I) & "文件中),请检查！！！"
             MsgBox(msg, MsgBoxStyle.Critical, "错误")
-            sr1.Close()
-            sw1.Close()
+            If Not sr1 Is Nothing Then sr1.Close()
+            If Not sw1 Is Nothing Then sw1.Close()
             System.Windows.Forms.Cursor.Current = Cursors.Default
             prb_jd.Visible = False
             cmd_dmjs.Enabled = False

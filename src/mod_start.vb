@@ -38,7 +38,7 @@ Module mod_start
 		mysection = svalue
 		For i = 1 To Len(svalue)
 			If Mid(svalue, i, 1) = Chr(13) Or Mid(svalue, i, 1) = Chr(10) Then
-				Mid(svalue, i) = ""
+				mysection = Replace(mysection, Mid(svalue, i, 1), "")
 			End If
 		Next 
 		

@@ -109,6 +109,14 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
+    Public Sub Custom_grid_at_1_500_vertical_scales_the_section_as_the_grid()
+        Dim folder = SectionFolder(1)
+        Draw(folder, "[定制网格]" & vbLf & "YS=定制样式1" & vbLf & "[定制样式1]" & vbLf & "HXBL=1" & vbLf & "ZXBL=2" & vbLf &
+             "HX_MIN=0" & vbLf & "HX_MAX=100" & vbLf & "ZX_MIN=0" & vbLf & "ZX_MAX=20" & vbLf & "GCJZ=0" & vbLf, Function(m) m.Menu_DZWG)
+        Assert.Equal({0.0, 0.8, 10.0, 0.8}, Section("K1"))
+    End Sub
+
+    <Fact>
     Public Sub Cancelled_file_dialog_draws_nothing()
         Dim main As frmstart = Nothing
         acadApp = Nothing

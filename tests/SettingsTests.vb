@@ -28,13 +28,15 @@ Public Class SettingsTests
                     main = ShowSettings()
                     main.COB_WGLX.SelectedIndex = 1
                     main.COB_HBL.SelectedIndex = 0
-                    main.COB_FWG.Text = "50L20R30"
+                    main.COB_FWG.Text = "50L20R30" & vbCrLf
                     main.NU_ZMIN.Value = 3
                     main.COB_GC.SelectedIndex = 1
                     main.CMD_WGOK1.PerformClick()
                 End Sub)
         Assert.Equal({"1", "0", "50L20R30", "3", "1", "missing"},
                      {"WGLX", "HXBL", "TXTFWGLX", "ZXMIN", "GCJZ", "TXTFWGLX500"}.Select(Function(k) Ini("预定网格", k)))
+        ' A pasted line break is dropped, so every line of the file is still a section or a key.
+        Assert.DoesNotContain("", File.ReadAllLines(sinifile.Replace("\", "/")))
         Gui.Run(Sub()
                     main.COB_HBL.SelectedIndex = 1
                     main.COB_FWG.Text = "100L40R60"

@@ -78,5 +78,13 @@ Public Class SortAndComputeTests
         Assert.Equal(0, main.lstfile.Items.Count)
         Assert.False(main.cmd_dmjs.Enabled)
         Gui.Run(Sub() main.Close())
+        ' A file named SJCG leaves no room for the output folder, so no writer is ever opened.
+        folder = NewFolder()
+        File.WriteAllText(Path.Combine(folder, "X1.ddm"), Lines("100,1", "0.00,1.000"))
+        File.WriteAllText(Path.Combine(folder, "SJCG"), "")
+        main = Compute(folder, "X1.ddm", listed)
+        Assert.Equal("程序出现的错误(大约在X1.ddm文件中),请检查！！！", Gui.Messages.Last())
+        Assert.Equal("NO PATH!", main.lbljspath.Text)
+        Gui.Run(Sub() main.Close())
     End Sub
 End Class
