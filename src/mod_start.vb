@@ -15,34 +15,31 @@ Module mod_start
 	'获取ini文件信息
 	Public Function sGetINI(ByVal sinifile As String, ByVal ssection As String, ByVal skey As String, ByVal sDefault As String) As String
 		Dim lenght As Integer
-		Dim result As String
 		' The buffer must already hold 100 characters, matching nSize, because the API writes into
 		' it in place.
-		Dim bufstr As String = New String(" "c, 100)
-		bufstr = Space(100)
+		Dim bufstr As String = Space(100)
 		
 		' The API copies at most 99 characters plus a closing null and returns the count, so
 		' longer values come back cut to 99. A missing key yields sDefault.
 		lenght = GetPrivateProfileString(ssection, skey, sDefault, bufstr, 100, sinifile)
 		' Left drops the space padding after the copied text. For "abc", lenght is 3.
-		result = Left(bufstr, lenght)
-		sGetINI = result
+		sGetINI = Left(bufstr, lenght)
 		
 	End Function
 	
 	'写入ini文件
 	Public Function writeINI(ByVal sinifile As String, ByVal ssection As String, ByVal skey As String, ByVal svalue As String)
 		Dim i As Integer
-		Dim mysection As String
+		Dim myvalue As String
 		
-		mysection = svalue
+		myvalue = svalue
 		For i = 1 To Len(svalue)
 			If Mid(svalue, i, 1) = Chr(13) Or Mid(svalue, i, 1) = Chr(10) Then
-				mysection = Replace(mysection, Mid(svalue, i, 1), "")
+				myvalue = Replace(myvalue, Mid(svalue, i, 1), "")
 			End If
 		Next 
 		
-		i = WritePrivateProfileString(ssection, skey, mysection, sinifile)
+		i = WritePrivateProfileString(ssection, skey, myvalue, sinifile)
 		
 		Exit Function
 	End Function
