@@ -71,8 +71,6 @@ Partial Public Class frmstart
         Application.DoEvents()
         For j = 1 To FILECOUNT
             Application.DoEvents()
-            Dim LAYERNAME As String
-            Dim LAYERCOLOR As Integer
             Dim MYLAYER As AcadLayer
             Dim NWM As AcadLWPolyline
             Dim txt As AcadText
@@ -129,7 +127,7 @@ Partial Public Class frmstart
             DRAW_WG(XBZXZ, XBZDZ, YBZDZ, YBZXZ, WG_XB, WG_YB, WGZX, l, i)
             ' NDSJ takes two doubles per data line after the two header lines. A file of 12 lines
             ' gives 10 vertices in 20 slots.
-            Lmenwei = file_count_lines((FILE_DM))
+            Lmenwei = file_count_lines(FILE_DM)
             ReDim NDSJ((Lmenwei - 2) * 2 - 1)
             Dim Mystre As StreamReader
             Mystre = New StreamReader(FILE_DM, System.Text.Encoding.Default)
@@ -171,9 +169,7 @@ Partial Public Class frmstart
                 j1 = j1 + 1
             Loop
             Mystre.Close()
-            LAYERNAME = "原始断面"
-            LAYERCOLOR = 4
-            MYLAYER = CreateLayer(LAYERNAME, LAYERCOLOR)
+            MYLAYER = CreateLayer("原始断面", AcColor.acCyan)
             acadDoc.ActiveLayer = MYLAYER
             ' The lightweight polyline takes a flat x, y array, so NDSJ must hold an even count
             ' with at least two vertices.
@@ -452,7 +448,7 @@ Partial Public Class frmstart
                 xyzsj = xyzsj & ","
                 sjzh()
                 DMLC = xsj
-                Myhangshu = file_count_lines((mdmpath))
+                Myhangshu = file_count_lines(mdmpath)
                 ' The two header lines are not data, so indexes run from 0 to the line count minus
                 ' 3.
                 ReDim DMXx(Myhangshu - 3)
@@ -478,7 +474,7 @@ Partial Public Class frmstart
                     End If
                     i = i + 1
                 Loop
-                bubblesort((DMXx))
+                bubblesort(DMXx)
                 For i = 0 To DMXx.GetLength(0) - 1
                     ' Stations are written with two decimals and values with three.
                     fileRstring.WriteLine(Format(DMXx(i), "0.00") & "," & Format(ds(i), "0.000"))
